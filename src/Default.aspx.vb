@@ -23,7 +23,7 @@ Public Class _Default
         nome = If(nome, String.Empty).Trim
         quantita = If(quantita, String.Empty).Trim
         If nome.Length > 0 Then
-            strFILTRO = strFILTRO & "NomeProdotto like '%" & nome.Replace("'", "''") & "%' AND "
+            strFILTRO = strFILTRO & "NomeProdotto like '%" & Text.RegularExpressions.Regex.Replace(nome.Replace("'", "''"), "[\[\]%*]", "[$0]") & "%' AND "
         End If
 
         Dim q As Decimal

@@ -14,7 +14,7 @@ Partial Public Class Register
         FormsAuthentication.SetAuthCookie(RegisterUser.UserName, False)
 
         Dim continueUrl As String = RegisterUser.ContinueDestinationPageUrl
-        If String.IsNullOrEmpty(continueUrl) Then
+        If String.IsNullOrEmpty(continueUrl) OrElse Not continueUrl.StartsWith("/") OrElse continueUrl.StartsWith("//") OrElse continueUrl.StartsWith("/\") Then
             continueUrl = "~/"
         End If
         Response.Redirect(continueUrl)

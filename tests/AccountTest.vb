@@ -20,9 +20,9 @@ Public Class AccountTest
     <Fact>
     Public Sub RegistrazioneAccedeERifiutaNomiPresiEPasswordCorte()
         Dim nome = NuovoNome(), sito As New Sito
-        sito.Apri("Register.aspx")
+        sito.Apri("Register.aspx?ReturnUrl=http%3a%2f%2fexample.org%2faltrove")
         Registra(sito, nome, "segreto1")
-        Assert.Equal("/", sito.Url.PathAndQuery)
+        Assert.Equal("http://127.0.0.1:8080/", sito.Url.ToString)
         sito.Apri("ChangePassword.aspx")
         Assert.Equal("/ChangePassword.aspx", sito.Url.PathAndQuery)
 

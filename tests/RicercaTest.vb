@@ -21,6 +21,9 @@ Public Class RicercaTest
     Public Sub QuantitaNonNumericaIgnorata()
         sito.Apri("Default.aspx?NOME=an&QTA=dieci")
         Assert.Equal({"Banane", "Arance", "Ananas"}, Prodotti())
+        sito.Apri("Default.aspx?NOME=B%5ba%25*")
+        Assert.Contains("<title>Prodotti", sito.Html)
+        Assert.Empty(Prodotti())
     End Sub
 
     <Fact>
