@@ -8,11 +8,11 @@ Public Class Sito
     Public Html As String
     Public Url As Uri
 
-    Public Function Apri(ByVal indirizzo As String) As String
-        Return Leggi(client.GetAsync(indirizzo).Result)
-    End Function
+    Public Sub Apri(ByVal indirizzo As String)
+        Leggi(client.GetAsync(indirizzo).Result)
+    End Sub
 
-    Public Function Invia(ByVal ParamArray campi() As String) As String
+    Public Sub Invia(ByVal ParamArray campi() As String)
         Dim form As New Dictionary(Of String, String)
         For Each m As Match In Regex.Matches(Html, "type=""hidden"" name=""(\w+)"" id=""\w+"" value=""([^""]*)""")
             form(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
@@ -20,12 +20,11 @@ Public Class Sito
         For i = 0 To campi.Length - 1 Step 2
             form(campi(i)) = campi(i + 1)
         Next
-        Return Leggi(client.PostAsync(Url, New FormUrlEncodedContent(form)).Result)
-    End Function
+        Leggi(client.PostAsync(Url, New FormUrlEncodedContent(form)).Result)
+    End Sub
 
-    Private Function Leggi(ByVal risposta As HttpResponseMessage) As String
+    Private Sub Leggi(ByVal risposta As HttpResponseMessage)
         Url = risposta.RequestMessage.RequestUri
         Html = risposta.Content.ReadAsStringAsync().Result
-        Return Html
-    End Function
+    End Sub
 End Class
