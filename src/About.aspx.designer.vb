@@ -1,2 +1,2 @@
-Partial Public Class [About]
+Partial Public Class About
 End Class
