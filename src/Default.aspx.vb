@@ -63,7 +63,7 @@ Public Class _Default
         SqlDataSource1.FilterExpression = strFILTRO
 
         'REDIRECT per resettare la pagina
-        Response.Redirect("~\\Default.aspx?NOME=" & HttpUtility.UrlEncode(Me.txtNomeProdotto.Text) & "&QTA=" & HttpUtility.UrlEncode(Me.txtQuantita.Text))
+        Response.Redirect("~/Default.aspx?NOME=" & HttpUtility.UrlEncode(Me.txtNomeProdotto.Text) & "&QTA=" & HttpUtility.UrlEncode(Me.txtQuantita.Text))
 
     End Sub
 
@@ -79,7 +79,7 @@ Public Class _Default
         Me.txtNomeProdotto.Text = ""
         Me.txtQuantita.Text = ""
         SqlDataSource1.FilterExpression = String.Empty
-        Response.Redirect("~\\Default.aspx")
+        Response.Redirect("~/Default.aspx")
     End Sub
 
 
